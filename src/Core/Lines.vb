@@ -18,18 +18,18 @@ Public Class Lines(Of L)
     End Sub
     Private Property ArrayOfL As L()
         Get
-            For Each instance In MasterTypePropertyInfo
+            For Each propertyInfo In MasterTypePropertyInfo
                 ' The first property typed exactly L() wins; without one, Nothing is returned.
-                If instance.PropertyType.Equals(GetType(L())) Then
-                    Return instance.GetValue(Master, Nothing)
+                If propertyInfo.PropertyType.Equals(GetType(L())) Then
+                    Return propertyInfo.GetValue(Master, Nothing)
                 End If
             Next
             Return Nothing
         End Get
         Set(ByVal value As L())
-            For Each instance In MasterTypePropertyInfo
-                If instance.PropertyType.Equals(GetType(L())) Then
-                    instance.SetValue(Master, value, Nothing)
+            For Each propertyInfo In MasterTypePropertyInfo
+                If propertyInfo.PropertyType.Equals(GetType(L())) Then
+                    propertyInfo.SetValue(Master, value, Nothing)
                     ' With no matching property the write is silently dropped.
                     Exit For
                 End If
